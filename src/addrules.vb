@@ -5,16 +5,16 @@ Public Class addrules
         Dim con As String
         For i = 0 To ListBox1.Items.Count - 1 Step 1
             ' When Form1.addtext reads "0" the rules go to ListBox1 and 清理垃圾.txt, otherwise to
-            ' ListBox2 and 清理痕迹.txt. Each pass rewrites the file with all lines so far, so it ends
-            ' holding only this dialog's rules. With no rules nothing is written.
+            ' ListBox2 and 清理痕迹.txt. Each pass appends its rule to the file, so the rules saved
+            ' before stay. With no rules nothing is written.
             If (Form1.addtext.Text = "0") Then
                 Form1.ListBox1.Items.Add(ListBox1.Items.Item(i))
-                con = con & ListBox1.Items.Item(i) & vbCrLf
-                My.Computer.FileSystem.WriteAllText("清理垃圾.txt", con, False)
+                con = ListBox1.Items.Item(i) & vbCrLf
+                My.Computer.FileSystem.WriteAllText("清理垃圾.txt", con, True)
             Else
                 Form1.ListBox2.Items.Add(ListBox1.Items.Item(i))
-                con = con & ListBox1.Items.Item(i) & vbCrLf
-                My.Computer.FileSystem.WriteAllText("清理痕迹.txt", con, False)
+                con = ListBox1.Items.Item(i) & vbCrLf
+                My.Computer.FileSystem.WriteAllText("清理痕迹.txt", con, True)
             End If
         Next
         Me.Close()
