@@ -4,6 +4,21 @@ Public Class Form1
         ' Each list comes back from the file that addrules saves it to, one rule a line.
         LoadRules(ListBox1, "清理垃圾.txt")
         LoadRules(ListBox2, "清理痕迹.txt")
+        ' This computer's information, one labelled line each.
+        Dim id As New computerid
+        With id
+            .ComputerName = My.Computer.Name
+            .CpuID = .GetCpuID()
+            .DiskID = .GetDiskID()
+            .IpAddress = .GetIPAddress()
+            .MacAddress = .GetMacAddress()
+            .SystemType = .GetSystemType()
+            .TotalPhysicalMemory = .GetTotalPhysicalMemory()
+            .LoginUserName = .GetUserName()
+            TextBox1.Lines = {"计算机名: " & .ComputerName, "CPU序列号: " & .CpuID, "硬盘序列号: " & .DiskID, "硬盘型号: " & .GetDiskModel(),
+                              "主板序列号: " & .GetmainboardID(), "IP地址: " & .IpAddress, "MAC地址: " & .MacAddress, "系统类型: " & .SystemType,
+                              "总物理内存: " & .TotalPhysicalMemory, "登录用户名: " & .LoginUserName}
+        End With
     End Sub
 
     Private Sub LoadRules(ByVal list As System.Windows.Forms.ListBox, ByVal file As String)

@@ -1,6 +1,6 @@
-' The rule editor and the main window's lists, run as the program joins them: Form1 and addrules
-' default instances and real button clicks, in a temporary folder.
-Public Class RulesTests
+' The program run as it joins its parts: Form1 and addrules default instances and real button
+' clicks, in a temporary folder that is also the made machine that the WMI stand-in reads.
+Partial Public Class ProgramTests
     Implements IDisposable
 
     Private ReadOnly folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
@@ -8,6 +8,7 @@ Public Class RulesTests
     Public Sub New()
         Directory.CreateDirectory(folder)
         Directory.SetCurrentDirectory(folder)
+        Environment.SetEnvironmentVariable("WMI_ROOT", folder)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
