@@ -66,7 +66,7 @@ Public Class computerid
 
             Dim oObjects As ManagementObjectCollection = oClass.GetInstances
 
-            ' Returns the model of the last drive enumerated; GetDiskModel_1 stops at the first.
+            ' Returns the model of the last drive enumerated; GetFirstDiskModel stops at the first.
             For Each oObject As ManagementObject In oObjects
                 model = oObject.Properties("Model").Value.ToString()
 
@@ -79,7 +79,7 @@ Public Class computerid
 
     End Function
 
-    Function GetDiskModel_1() As String
+    Function GetFirstDiskModel() As String
         Try
             Dim model As String = ""
 
@@ -111,8 +111,8 @@ Public Class computerid
             Dim BaseBoardID As String = ""
             Dim searcher As ManagementObjectSearcher = New ManagementObjectSearcher("Select * FROM Win32_BaseBoard")
             ' Only the first board is read, with spaces removed as in GetDiskID.
-            For Each wmi_HD As ManagementObject In searcher.Get()
-                BaseBoardID = wmi_HD.Properties("SerialNumber").Value.ToString()
+            For Each wmi_Board As ManagementObject In searcher.Get()
+                BaseBoardID = wmi_Board.Properties("SerialNumber").Value.ToString()
                 BaseBoardID = BaseBoardID.Replace(" ", "")
                 Exit For
             Next

@@ -32,7 +32,7 @@ Partial Public Class ProgramTests
         MakeMachine()
         Dim id As New WINzhushou.computerid
         Assert.Equal("Disk Two", id.GetDiskModel())
-        Assert.Equal("Disk One", id.GetDiskModel_1())
+        Assert.Equal("Disk One", id.GetFirstDiskModel())
     End Sub
 
     <Fact>
