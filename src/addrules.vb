@@ -2,19 +2,16 @@ Public Class addrules
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim i As Integer
-        Dim con As String
         For i = 0 To ListBox1.Items.Count - 1 Step 1
             ' When Form1.addtext reads "0" the rules go to ListBox1 and 清理垃圾.txt, otherwise to
             ' ListBox2 and 清理痕迹.txt. Each pass appends its rule to the file, so the rules saved
             ' before stay. With no rules nothing is written.
             If (Form1.addtext.Text = "0") Then
                 Form1.ListBox1.Items.Add(ListBox1.Items.Item(i))
-                con = ListBox1.Items.Item(i) & vbCrLf
-                My.Computer.FileSystem.WriteAllText("清理垃圾.txt", con, True)
+                My.Computer.FileSystem.WriteAllText("清理垃圾.txt", ListBox1.Items.Item(i) & vbCrLf, True)
             Else
                 Form1.ListBox2.Items.Add(ListBox1.Items.Item(i))
-                con = ListBox1.Items.Item(i) & vbCrLf
-                My.Computer.FileSystem.WriteAllText("清理痕迹.txt", con, True)
+                My.Computer.FileSystem.WriteAllText("清理痕迹.txt", ListBox1.Items.Item(i) & vbCrLf, True)
             End If
         Next
         Me.Close()
